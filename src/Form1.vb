@@ -397,6 +397,8 @@ Public Class Form1
             If (MessageBox.Show("If you exit without Start/Restarting the dLFaxMail service your changes will be ignored. Do you really wish to exit without Restarting the service?", appname, MessageBoxButtons.YesNo) = DialogResult.No) Then
                 Exit Sub
             End If
+            ' Answered once: Form1_Closing, raised by Application.Exit, must not ask again.
+            bChanged = False
         End If
         Application.Exit()
     End Sub
