@@ -242,7 +242,7 @@ Partial Class Form1
         Me.bodybox.Size = New System.Drawing.Size(376, 80)
         Me.bodybox.TabIndex = 14
         Me.bodybox.Text = "A fax message has been forwarded to you by the dLFaxMail service and is attached" & _
-        ". \rPlease ensure your anti-virus software is up-to-date before opening any att" & _
+        ". " & vbCrLf & "Please ensure your anti-virus software is up-to-date before opening any att" & _
         "achments."
         '
         'StartButton

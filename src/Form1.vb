@@ -221,6 +221,7 @@ Public Class Form1
         ' are still written, but they will not be found on the next load.
         If Not (myKey Is Nothing) Then
             myKey.SetValue("Homedir", sCurDir)
+            myKey.Close()
         Else
             MessageBox.Show("Product not correctly installed", appname)
         End If
@@ -269,6 +270,7 @@ Public Class Form1
         Try
             myservice2 = New ServiceController("Fax")
             instate = myservice2.Status.Equals(ServiceControllerStatus.Running)
+            myservice2.Close()
             If Not (instate) Then
                 MessageBox.Show("Cannot start dLFaxMail unless Fax service is Running", appname)
                 Exit Sub
@@ -282,6 +284,7 @@ Public Class Form1
             Try
                 myservice3 = New ServiceController("Simple Mail Transfer Protocol (SMTP)")
                 instate = myservice3.Status.Equals(ServiceControllerStatus.Running)
+                myservice3.Close()
                 If Not (instate) Then
                     MessageBox.Show("Cannot start dLFaxMail for local SMTP unless SMTP service is Running", appname)
                     Exit Sub
@@ -303,6 +306,7 @@ Public Class Form1
             End If
             myservice1.Start()
             myservice1.WaitForStatus(ServiceControllerStatus.Running)
+            myservice1.Close()
         Catch e2 As Exception
             MessageBox.Show("dLFaxMail service cannot start", appname)
         End Try
