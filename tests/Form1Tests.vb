@@ -250,9 +250,10 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ViewLog_OpensTheLogInNotepad()
-        ' A notepad.exe of the test's own, first on PATH, writes down the file that it is given.
+        ' A notepad.exe of the test's own, first on PATH, writes down the file that it is given and,
+        ' like the editor's window, stays a while for AppActivate to find it.
         Dim opened As String = Path.Combine(root, "opened")
-        File.WriteAllText(Path.Combine(root, "notepad.exe"), "#!/bin/sh" + vbLf + "printf '%s' ""$1"" > " + opened + vbLf)
+        File.WriteAllText(Path.Combine(root, "notepad.exe"), "#!/bin/sh" + vbLf + "printf '%s' ""$1"" > " + opened + vbLf + "sleep 5" + vbLf)
         Process.Start("chmod", "+x " + Path.Combine(root, "notepad.exe")).WaitForExit()
         Dim pathBefore As String = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", root + ":" + pathBefore)
