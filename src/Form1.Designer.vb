@@ -43,13 +43,13 @@ Partial Class Form1
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents CloseButton As System.Windows.Forms.Button
     Friend WithEvents LocalMS As System.Windows.Forms.CheckBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents InstallButton As System.Windows.Forms.Button
     Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
     Friend WithEvents HelpButton As System.Windows.Forms.Button
     Friend WithEvents Label9 As System.Windows.Forms.Label
     Friend WithEvents faxesdir As System.Windows.Forms.TextBox
     Friend WithEvents CopyDirButton As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents ViewArchiveButton As System.Windows.Forms.Button
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents nofaxes As System.Windows.Forms.TextBox
@@ -95,13 +95,13 @@ Partial Class Form1
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.CloseButton = New System.Windows.Forms.Button
         Me.LocalMS = New System.Windows.Forms.CheckBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.InstallButton = New System.Windows.Forms.Button
         Me.GroupBox3 = New System.Windows.Forms.GroupBox
         Me.HelpButton = New System.Windows.Forms.Button
         Me.Label9 = New System.Windows.Forms.Label
         Me.faxesdir = New System.Windows.Forms.TextBox
         Me.CopyDirButton = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.ViewArchiveButton = New System.Windows.Forms.Button
         Me.GroupBox4 = New System.Windows.Forms.GroupBox
         Me.DeleteButton = New System.Windows.Forms.Button
         Me.Label16 = New System.Windows.Forms.Label
@@ -407,17 +407,17 @@ Partial Class Form1
         Me.LocalMS.TabIndex = 28
         Me.LocalMS.Text = "Use Local"
         '
-        'Button1
+        'InstallButton
         '
-        Me.Button1.Location = New System.Drawing.Point(216, 24)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(96, 24)
-        Me.Button1.TabIndex = 29
-        Me.Button1.Text = "Install/Uniinstall"
+        Me.InstallButton.Location = New System.Drawing.Point(216, 24)
+        Me.InstallButton.Name = "InstallButton"
+        Me.InstallButton.Size = New System.Drawing.Size(96, 24)
+        Me.InstallButton.TabIndex = 29
+        Me.InstallButton.Text = "Install/Uniinstall"
         '
         'GroupBox3
         '
-        Me.GroupBox3.Controls.Add(Me.Button1)
+        Me.GroupBox3.Controls.Add(Me.InstallButton)
         Me.GroupBox3.Location = New System.Drawing.Point(8, 352)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(328, 64)
@@ -459,13 +459,13 @@ Partial Class Form1
         Me.CopyDirButton.TabIndex = 34
         Me.CopyDirButton.Text = "Copy Faxes directory name"
         '
-        'Button2
+        'ViewArchiveButton
         '
-        Me.Button2.Location = New System.Drawing.Point(88, 40)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(72, 24)
-        Me.Button2.TabIndex = 35
-        Me.Button2.Text = "View"
+        Me.ViewArchiveButton.Location = New System.Drawing.Point(88, 40)
+        Me.ViewArchiveButton.Name = "ViewArchiveButton"
+        Me.ViewArchiveButton.Size = New System.Drawing.Size(72, 24)
+        Me.ViewArchiveButton.TabIndex = 35
+        Me.ViewArchiveButton.Text = "View"
         '
         'GroupBox4
         '
@@ -473,7 +473,7 @@ Partial Class Form1
         Me.GroupBox4.Controls.Add(Me.Label16)
         Me.GroupBox4.Controls.Add(Me.nofaxes)
         Me.GroupBox4.Controls.Add(Me.Label15)
-        Me.GroupBox4.Controls.Add(Me.Button2)
+        Me.GroupBox4.Controls.Add(Me.ViewArchiveButton)
         Me.GroupBox4.Location = New System.Drawing.Point(400, 248)
         Me.GroupBox4.Name = "GroupBox4"
         Me.GroupBox4.Size = New System.Drawing.Size(176, 80)

@@ -421,7 +421,7 @@ Public Class Form1
     ''' Runs the service Setup. If DLFaxMail can be queried, it is taken as installed and stopped
     ''' without waiting. If it cannot, the Fax service must be running before Setup may run.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub InstallButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InstallButton.Click
         Dim badinst As Boolean
         Dim Myservice1 As ServiceController
         Dim setupname As String
@@ -531,7 +531,7 @@ Public Class Form1
         bChanged = True
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub ViewArchiveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewArchiveButton.Click
         Dim cmdname As String
         Dim MyTrace As Integer
 

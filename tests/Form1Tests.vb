@@ -227,13 +227,13 @@ Public Class Form1Tests
     <Fact>
     Public Sub InstallUninstall_RunsSetupToInstallThenRemoveTheService()
         OpenForm()
-        Assert.Empty(Press("Button1"))
+        Assert.Empty(Press("InstallButton"))
         Assert.Equal("Stopped", ServiceState("DLFaxMail"))
         Assert.Equal("Stopped", Field("dlstate").Text)
         Using key As RegistryKey = Registry.LocalMachine.OpenSubKey(keyName)
             Assert.NotNull(key)
         End Using
-        Assert.Empty(Press("Button1"))
+        Assert.Empty(Press("InstallButton"))
         Assert.Equal("not installed", ServiceState("DLFaxMail"))
         Assert.Equal("Not found", Field("dlstate").Text)
     End Sub
@@ -242,9 +242,9 @@ Public Class Form1Tests
     Public Sub InstallUninstall_NeedsTheFaxService()
         OpenForm()
         SetService("Fax", "Stopped")
-        Assert.Equal({"Please ensure that Fax service is running correctly before installing dLFaxMail"}, Press("Button1"))
+        Assert.Equal({"Please ensure that Fax service is running correctly before installing dLFaxMail"}, Press("InstallButton"))
         File.Delete(Path.Combine(services, "Fax"))
-        Assert.Equal({"dLFaxMail service cannot be installed unless Fax service is installed"}, Press("Button1"))
+        Assert.Equal({"dLFaxMail service cannot be installed unless Fax service is installed"}, Press("InstallButton"))
         Assert.Equal("not installed", ServiceState("DLFaxMail"))
     End Sub
 
