@@ -379,7 +379,7 @@ Public Class Form1
 
     Private Sub ViewLogButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewLogButton.Click
         Dim cmdname As String
-        Dim MyTrace As Integer
+        Dim processId As Integer
         Dim i As Integer
         sCurDir = inbox.Text
         i = sCurDir.Length
@@ -391,8 +391,8 @@ Public Class Form1
             cmdname = "notepad.exe """ + logfile + """"
             ' Shell returns the process ID, and AppActivate uses it to bring the editor to the
             ' front.
-            MyTrace = Shell(cmdname, AppWinStyle.NormalFocus, False, -1)
-            AppActivate(MyTrace)
+            processId = Shell(cmdname, AppWinStyle.NormalFocus, False, -1)
+            AppActivate(processId)
         End If
     End Sub
 
@@ -455,7 +455,7 @@ Public Class Form1
         setupname = System.IO.Directory.GetCurrentDirectory + "\service\Setup.exe"
         If (System.IO.File.Exists(setupname) = True) Then
             ' Waits for Setup for at most 300000 ms, which is 5 minutes.
-            Dim myOUT As Integer = Shell("""" + setupname + """", AppWinStyle.NormalFocus, True, 300000)
+            Shell("""" + setupname + """", AppWinStyle.NormalFocus, True, 300000)
         Else
             MessageBox.Show("dLFaxMail service Setup not found - please check installation", appname)
         End If
@@ -533,7 +533,6 @@ Public Class Form1
 
     Private Sub ViewArchiveButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ViewArchiveButton.Click
         Dim cmdname As String
-        Dim MyTrace As Integer
 
         Dim i As Integer
         Dim dirname As String
@@ -545,7 +544,7 @@ Public Class Form1
         dirname = sCurDir + archivename + "\"
         If (System.IO.Directory.Exists(dirname) = True) Then
             cmdname = "explorer.exe """ + dirname + """"
-            MyTrace = Shell(cmdname, AppWinStyle.NormalFocus, False, -1)
+            Shell(cmdname, AppWinStyle.NormalFocus, False, -1)
         End If
     End Sub
     ''' <summary>
