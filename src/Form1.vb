@@ -57,7 +57,7 @@ Public Class Form1
         appname = "dLFaxMail controller"
 
         Dim myKey As RegistryKey
-        keyName = "Software\\dalbeRa\\Fax2Mail"
+        keyName = "Software\dalbeRa\Fax2Mail"
         myKey = Registry.LocalMachine.OpenSubKey(keyName, False)
         MyBoolean = False
         If Not (myKey Is Nothing) Then
@@ -214,7 +214,7 @@ Public Class Form1
             System.IO.Directory.CreateDirectory(fax2)
         End If
 
-        keyName = "Software\\dalbeRa\\Fax2Mail"
+        keyName = "Software\dalbeRa\Fax2Mail"
         myKey = Registry.LocalMachine.OpenSubKey(keyName, True)
 
         ' Form1_Load reads the ini only when this key exists. If the key is missing, the settings

@@ -10,7 +10,7 @@ Imports Xunit
 Public Class Form1Tests
     Implements IDisposable
 
-    Private Const keyName As String = "Software\\dalbeRa\\Fax2Mail"
+    Private Const keyName As String = "Software\dalbeRa\Fax2Mail"
     Private ReadOnly root As String = Path.Combine(Path.GetTempPath(), "faxmailc-" + Guid.NewGuid().ToString("N"))
     Private ReadOnly home As String = Path.Combine(root, "home")
     Private ReadOnly services As String = Path.Combine(root, "services")

@@ -13,7 +13,7 @@ Module Setup
             File.Delete(service)
         Else
             File.WriteAllText(service, "Stopped")
-            Registry.LocalMachine.CreateSubKey("Software\\dalbeRa\\Fax2Mail").Close()
+            Registry.LocalMachine.CreateSubKey("Software\dalbeRa\Fax2Mail").Close()
         End If
     End Sub
 
